@@ -249,7 +249,39 @@ Imports Ascend.Windows.Forms
         RaiseEvent MouseEnter(sender, e)
     End Sub
     Private Sub GradientCaption1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.MouseLeave
+        ' A pointer that leaves the button while over the image gets no further MouseMove, so the
+        ' pending MouseImageLeave is raised here.
+        If _MouseImageEnterReported Then
+            _MouseImageEnterReported = False
+            RaiseEvent MouseImageLeave()
+        End If
+
         RaiseEvent MouseLeave(sender, e)
+    End Sub
+    Private Sub GradientNavigationButtonControl_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GradientNavigationButtonControl.MouseUp
+        RaiseEvent MouseUp(sender, e)
+    End Sub
+    Private Sub GradientNavigationButtonControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GradientNavigationButtonControl.MouseMove
+        Dim isOverImage As Boolean = IsMouseOnImage(e)
+
+        If (isOverImage And Not _MouseImageEnterReported) Then
+            _MouseImageEnterReported = True
+            _MouseImageLeaveReported = False
+
+            RaiseEvent MouseImageEnter()
+        End If
+
+        If (Not isOverImage And Not _MouseImageLeaveReported) Then
+            _MouseImageLeaveReported = True
+            If _MouseImageEnterReported Then
+                _MouseImageEnterReported = False
+                RaiseEvent MouseImageLeave()
+            End If
+        End If
+
+        ' This is raised on every move, not only when the state changes.
+        RaiseEvent MouseOverImage(isOverImage)
+        RaiseEvent MouseMove(sender, e)
     End Sub
 
     ''' <summary>

@@ -10,6 +10,10 @@ Public Class GradientNavigationButtonWrapperTests
         AddHandler _wrapper.MouseDown, Sub(sender, e) _heard.Add($"Down {e.Button}")
         AddHandler _wrapper.MouseEnter, Sub(sender, e) _heard.Add("Enter")
         AddHandler _wrapper.MouseLeave, Sub(sender, e) _heard.Add("Leave")
+        AddHandler _wrapper.MouseUp, Sub(sender, e) _heard.Add($"Up {e.Button}")
+        AddHandler _wrapper.MouseOverImage, Sub(isOverImage) _heard.Add($"OverImage {isOverImage}")
+        AddHandler _wrapper.MouseImageEnter, Sub() _heard.Add("ImageEnter")
+        AddHandler _wrapper.MouseImageLeave, Sub() _heard.Add("ImageLeave")
         AddHandler _wrapper.MouseImageClick, Sub(sender, e) _heard.Add($"ImageClick {e.X},{e.Y}")
     End Sub
 
@@ -49,6 +53,23 @@ Public Class GradientNavigationButtonWrapperTests
         Raise(_button, "OnClick", At(50, 20, MouseButtons.Left))
         Raise(_button, "OnClick", At(8, 8, MouseButtons.Right))
         Assert.Equal({"ImageClick 8,8"}, _heard)
+    End Sub
+
+    <Fact>
+    Public Sub ImageHoverIsReportedOncePerEntryAndMouseUpReachesTheHost()
+        AddHandler _wrapper.MouseMove, Sub(sender, e) _heard.Add($"Move {e.X},{e.Y}")
+        _wrapper.Image = Square(16, Color.Lime)
+        For Each point As Point In {New Point(8, 8), New Point(9, 8), New Point(40, 20), New Point(8, 8)}
+            Raise(_button, "OnMouseMove", At(point.X, point.Y))
+        Next
+        Raise(_button, "OnMouseLeave", EventArgs.Empty)
+        Raise(_button, "OnMouseUp", At(8, 8, MouseButtons.Left))
+
+        Assert.Equal({"ImageEnter", "OverImage True", "Move 8,8",
+                      "OverImage True", "Move 9,8",
+                      "ImageLeave", "OverImage False", "Move 40,20",
+                      "ImageEnter", "OverImage True", "Move 8,8",
+                      "ImageLeave", "Leave", "Up Left"}, _heard)
     End Sub
 
 End Class
