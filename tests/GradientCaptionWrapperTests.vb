@@ -21,16 +21,17 @@ Public Class GradientCaptionWrapperTests
     Public Sub CaptionColoursAndImageArePainted()
         _wrapper.GradientHighColor = Color.Red
         _wrapper.GradientLowColor = Color.Blue
+        _wrapper.Caption = ""
         Dim plain As Bitmap = Render(_caption)
         Assert.True(plain.GetPixel(125, 2).R > 200 AndAlso plain.GetPixel(125, 29).B > 200)
-
-        _wrapper.Caption = "WWWW"
-        Assert.True(Differs(plain, Render(_caption)))
 
         _wrapper.Image = Square(16, Color.Lime)
         Dim withImage As Bitmap = Render(_caption)
         Assert.Equal(Color.Lime.ToArgb(), withImage.GetPixel(8, 16).ToArgb())
         Assert.NotEqual(Color.Lime.ToArgb(), withImage.GetPixel(8, 4).ToArgb())
+
+        _wrapper.Caption = "WWWW"
+        Assert.True(Differs(withImage, Render(_caption)))
     End Sub
 
     <Fact>
