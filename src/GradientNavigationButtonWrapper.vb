@@ -223,7 +223,7 @@ Imports Ascend.Windows.Forms
     ''' clicks. This handler runs alongside the MouseClick handler, so a left click on the image
     ''' also reaches hosts as MouseClick.
     ''' </summary>
-    Private Sub GradientCaption1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.Click
+    Private Sub GradientNavigationButtonControl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.Click
 
         ' Unlike MouseClick below, there is no mouse button filter here.
         If IsMouseOnImage(CType(e, MouseEventArgs)) Then
@@ -242,13 +242,13 @@ Imports Ascend.Windows.Forms
         End If
     End Sub
 
-    Private Sub GradientCaption1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GradientNavigationButtonControl.MouseDown
+    Private Sub GradientNavigationButtonControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GradientNavigationButtonControl.MouseDown
         RaiseEvent MouseDown(sender, e)
     End Sub
-    Private Sub GradientCaption1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.MouseEnter
+    Private Sub GradientNavigationButtonControl_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.MouseEnter
         RaiseEvent MouseEnter(sender, e)
     End Sub
-    Private Sub GradientCaption1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.MouseLeave
+    Private Sub GradientNavigationButtonControl_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles GradientNavigationButtonControl.MouseLeave
         ' A pointer that leaves the button while over the image gets no further MouseMove, so the
         ' pending MouseImageLeave is raised here.
         If _MouseImageEnterReported Then
